@@ -88,14 +88,14 @@ Public Class Form1
         'All that is here is not static on the screen
         'Texts on the sender, date, subject line and number of messages and selected message go here
 
-        Display.DrawText(senderlbl.Text.ToString, K8101.TextSize.size7x5, 0, 0, 113)
-        Display.DrawText(datelbl.Text.ToString, K8101.TextSize.size5x3, 0, 9, 113)
-        Display.DrawText(subjectlbl.Text.ToString, K8101.TextSize.size7x5, 0, 20, 128)
+        Display.DrawText(senderlbl.Text.ToString, K8101.TextSize.Large, 0, 0, 113)
+        Display.DrawText(datelbl.Text.ToString, K8101.TextSize.Small, 0, 9, 113)
+        Display.DrawText(subjectlbl.Text.ToString, K8101.TextSize.Large, 0, 20, 128)
         '###############################################################################################################'
-        Display.DrawText(countlbl.Text.ToString, K8101.TextSize.size7x5, 37, 56, 128)
-        Display.DrawText(countlbl.Text.ToString, K8101.TextSize.size7x5, 38, 56, 128)
-        Display.DrawText(selectedlbl.Text.ToString, K8101.TextSize.size7x5, 104, 56, 128)
-        Display.DrawText(selectedlbl.Text.ToString, K8101.TextSize.size7x5, 103, 56, 128)
+        Display.DrawText(countlbl.Text.ToString, K8101.TextSize.Large, 37, 56, 128)
+        Display.DrawText(countlbl.Text.ToString, K8101.TextSize.Large, 38, 56, 128)
+        Display.DrawText(selectedlbl.Text.ToString, K8101.TextSize.Large, 104, 56, 128)
+        Display.DrawText(selectedlbl.Text.ToString, K8101.TextSize.Large, 103, 56, 128)
     End Sub
     Private Sub DisplayStatic()
         'all that is static on the screen, the texts and the lines
@@ -108,8 +108,8 @@ Public Class Form1
         Display.DrawLine(0, 18, 127, 18)
         Display.DrawLine(0, 54, 127, 54)
 
-        Display.DrawText(totalmailtxt, K8101.TextSize.size7x5, 0, 56, 128)
-        Display.DrawText(shownmailtxt, K8101.TextSize.size7x5, 66, 56, 128)
+        Display.DrawText(totalmailtxt, K8101.TextSize.Large, 0, 56, 128)
+        Display.DrawText(shownmailtxt, K8101.TextSize.Large, 66, 56, 128)
     End Sub
 #End Region
 '###############################################################################################################'
@@ -324,7 +324,7 @@ Public Class Form1
             Timer1.Stop()
             Timer2.Stop()
             Display.ClearAll()
-            Display.DrawText(endtext, K8101.TextSize.size7x5, 43, 25, 128)
+            Display.DrawText(endtext, K8101.TextSize.Large, 43, 25, 128)
             Display.Backlight(5)
             NotifyIcon1.Visible = False
             Disconnect()

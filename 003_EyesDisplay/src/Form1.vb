@@ -41,7 +41,7 @@ Public Class Form1
             ' The timer is stopped first so that a tick cannot overwrite the farewell text.
             Timer1.Stop()
             Display.ClearAll()
-            Display.DrawText(Message, K8101.TextSize.Big, 43, 25, 128)
+            Display.DrawText(Message, K8101.TextSize.Large, 43, 25, 128)
             Display.Backlight(5)
             Disconnect()
         Catch ex As Exception

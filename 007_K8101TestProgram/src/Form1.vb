@@ -80,7 +80,7 @@ Public Class Form1
         ' This is the label text from the last tick, so it can be up to one second behind the
         ' clock.
         DateString = Datelbl.Text.ToString()
-        Display.DrawText(DateString, K8101.TextSize.Big, x1, y1, x2)
+        Display.DrawText(DateString, K8101.TextSize.Large, x1, y1, x2)
     End Sub
 
     'Function: 'DateSmallbtn_Click'
@@ -105,7 +105,7 @@ Public Class Form1
     'This function sends the 'Tekst2' string to the 'K8101.Drawtext' function to display the Tekst2 text on the device with a big font size hardcoded
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim Tekst2 As String = "Lorem Ipsum is simply dummy text of the printing and typesetting industry. Lorem Ipsum has been the industry's standard dummy text ever since the 1500s."
-        Display.DrawText(Tekst2, K8101.TextSize.Big, 0, 0, 128)
+        Display.DrawText(Tekst2, K8101.TextSize.Large, 0, 0, 128)
     End Sub
 
     'Function: 'Button2_Click'
@@ -199,13 +199,13 @@ Public Class Form1
     Private Delegate Sub startDelegate()
 
     'Function: 'Button10_Click'
-    'This function sends the path to the image ("images\background.bmp") to the 'K8101.DrawImage' function to display the background.bmp image on the device
+    'This function sends the path to the image ("images/background.bmp") to the 'K8101.DrawImage' function to display the background.bmp image on the device
     'The image must be 128x64 pixels in size
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         ' The path is relative to the executable folder, so the image must sit in an images
-        ' subfolder next to it. Windows accepts both the forward slash and the backslash as
-        ' separators here.
-        Display.DrawImage(Application.StartupPath & "/images\background.bmp")
+        ' subfolder next to it. The forward slash is a separator on every system; a backslash
+        ' would stay part of the file name under Mono.
+        Display.DrawImage(Application.StartupPath & "/images/background.bmp")
     End Sub
 
     'Function: 'Button11_Click'
@@ -248,7 +248,7 @@ Public Class Form1
         ' screen.
         Display.ClearAll()
         ' The shorter message below starts at x 20 instead of 7. Both use y 25 and x2 128.
-        Display.DrawText(Tekst3, K8101.TextSize.Big, 7, 25, 128)
+        Display.DrawText(Tekst3, K8101.TextSize.Large, 7, 25, 128)
         ' Device button events may arrive on a thread other than the UI thread, and form controls
         ' may only be changed on the UI thread. Invoke runs the label update there and waits until
         ' it finishes.
@@ -266,7 +266,7 @@ Public Class Form1
     Private Sub Display_ButtonPressed() Handles Display.ButtonPressed
         Dim Tekst4 As String = "Button pressed!"
         Display.ClearAll()
-        Display.DrawText(Tekst4, K8101.TextSize.Big, 20, 25, 128)
+        Display.DrawText(Tekst4, K8101.TextSize.Large, 20, 25, 128)
         ' This is the same UI-thread check as for the long press. The device drawing above has
         ' already run on the thread that raised the event.
         If (Me.InvokeRequired) Then

@@ -1,0 +1,57 @@
+#!/usr/bin/env bash
+# Starts the stand-ins that this machine needs in place of the K8101 on USB, and the programs
+# with them (see README.md):
+#   stubs/k8101.sh run PROGRAM [--no-emulator]  start 002, 003, 005 or 007 with the emulator
+#   stubs/k8101.sh emulator                     start socat's pty pair and the device emulator
+#   stubs/k8101.sh press short|long             press the emulated button
+#   stubs/k8101.sh stop                         stop the emulator and socat
+# The emulator's log and LCD picture: $K8101_RUN/emulator.log and lcd.png (/tmp/k8101 by default).
+set -e
+root=$(cd "$(dirname "$0")/.." && pwd)
+run=${K8101_RUN:-/tmp/k8101}
+mkdir -p "$run" "$root/stubs/bin"
+[ "$root/stubs/bin/libserialshim.so" -nt "$root/stubs/serialshim/serialshim.c" ] ||
+    LD_PRELOAD= gcc -shared -fPIC -O2 -o "$root/stubs/bin/libserialshim.so" "$root/stubs/serialshim/serialshim.c" -ldl
+
+stop() {
+    for name in emulator socat; do
+        [ -f "$run/$name.pid" ] && kill "$(cat "$run/$name.pid")" 2>/dev/null || true
+        rm -f "$run/$name.pid"
+    done
+    rm -f "$run/tty" "$run/device"
+}
+
+emulator() {
+    stop
+    socat pty,raw,echo=0,link="$run/tty" pty,raw,echo=0,link="$run/device" &
+    echo $! > "$run/socat.pid"
+    for _ in $(seq 50); do [ -e "$run/device" ] && break; sleep 0.1; done
+    [ -p "$run/button" ] || mkfifo "$run/button"
+    : > "$run/emulator.log"
+    mono "$root/stubs/K8101Emulator/bin/Debug/net48/K8101Emulator.exe" "$run/device" "$run/lcd.png" 0<>"$run/button" >> "$run/emulator.log" 2>&1 &
+    echo $! > "$run/emulator.pid"
+    for _ in $(seq 100); do [ -s "$run/lcd.png" ] && [ "$run/lcd.png" -nt "$run/socat.pid" ] && break; sleep 0.1; done
+}
+
+# What a program needs here: the serial-line shim, the WMI setting naming the emulator's port
+# with the K8101's USB ids, and a display.
+export LD_PRELOAD="$root/stubs/bin/libserialshim.so"
+export WMI_SERIAL_PORTS="$run/tty=USB\\VID_10CF&PID_8101\\5&2B1C3A7F&0&2"
+
+case "$1" in
+    emulator) emulator ;;
+    stop) stop ;;
+    press) echo "$2" > "$run/button" ;;
+    run)
+        if [ "$3" = "--no-emulator" ]; then stop; else emulator; fi
+        if [ -z "$DISPLAY" ]; then
+            Xvfb :99 -screen 0 1280x1024x24 >/dev/null 2>&1 &
+            export DISPLAY=:99
+            sleep 1
+        fi
+        exe=$(ls "$root/$2"_*/src/bin/Debug/net48/*.exe | head -n 1)
+        cd "$(dirname "$exe")"
+        exec mono "$exe"
+        ;;
+    *) sed -n '2,8p' "$0"; exit 2 ;;
+esac
