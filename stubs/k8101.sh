@@ -5,6 +5,7 @@
 #   stubs/k8101.sh emulator                     start socat's pty pair and the device emulator
 #   stubs/k8101.sh press short|long             press the emulated button
 #   stubs/k8101.sh stop                         stop the emulator and socat
+#   stubs/k8101.sh exec COMMAND...              run a command with what the programs need
 # The emulator's log and LCD picture: $K8101_RUN/emulator.log and lcd.png (/tmp/k8101 by default).
 set -e
 root=$(cd "$(dirname "$0")/.." && pwd)
@@ -35,6 +36,7 @@ emulator() {
 
 # What a program needs here: the serial-line shim, the WMI setting naming the emulator's port
 # with the K8101's USB ids, and a display.
+export K8101_RUN="$run"
 export LD_PRELOAD="$root/stubs/bin/libserialshim.so"
 export WMI_SERIAL_PORTS="$run/tty=USB\\VID_10CF&PID_8101\\5&2B1C3A7F&0&2"
 
@@ -42,16 +44,17 @@ case "$1" in
     emulator) emulator ;;
     stop) stop ;;
     press) echo "$2" > "$run/button" ;;
-    run)
-        if [ "$3" = "--no-emulator" ]; then stop; else emulator; fi
+    run|exec)
         if [ -z "$DISPLAY" ]; then
             Xvfb :99 -screen 0 1280x1024x24 >/dev/null 2>&1 &
             export DISPLAY=:99
             sleep 1
         fi
+        if [ "$1" = exec ]; then shift; exec "$@"; fi
+        if [ "$3" = "--no-emulator" ]; then stop; else emulator; fi
         exe=$(ls "$root/$2"_*/src/bin/Debug/net48/*.exe | head -n 1)
         cd "$(dirname "$exe")"
         exec mono "$exe"
         ;;
-    *) sed -n '2,8p' "$0"; exit 2 ;;
+    *) sed -n '2,9p' "$0"; exit 2 ;;
 esac

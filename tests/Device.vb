@@ -1,0 +1,80 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Threading
+
+' The K8101 emulator from stubs/ for the tests: started once for the run, read through its log.
+<SetUpFixture>
+Public Class Device
+    Private Shared ReadOnly Root As String = Path.GetFullPath(Path.Combine(TestContext.CurrentContext.TestDirectory, "../../../.."))
+    Private Shared ReadOnly Run As String = Environment.GetEnvironmentVariable("K8101_RUN")
+    Private Shared seen As Integer
+    ' This machine's serial ports as the WMI stand-in lists them: the emulator's port.
+    Public Shared ReadOnly Ports As String = Environment.GetEnvironmentVariable("WMI_SERIAL_PORTS")
+
+    <OneTimeSetUp>
+    Public Shared Sub Start()
+        Script("emulator")
+    End Sub
+
+    <OneTimeTearDown>
+    Public Shared Sub [Stop]()
+        Script("stop")
+    End Sub
+
+    Public Shared Sub Script(ParamArray args() As String)
+        Using p As Process = Process.Start("bash", Root & "/stubs/k8101.sh " & String.Join(" ", args))
+            p.WaitForExit()
+        End Using
+    End Sub
+
+    Public Shared Sub Press(kind As String)
+        Script("press", kind)
+    End Sub
+
+    ' The decoded lines the emulator logged since the last call of Mark.
+    Public Shared Function Lines() As List(Of String)
+        Using reader As New StreamReader(New FileStream(Run & "/emulator.log", FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
+            Return reader.ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Skip(seen).ToList()
+        End Using
+    End Function
+
+    Public Shared Sub Mark()
+        Thread.Sleep(200)
+        seen += Lines().Count
+    End Sub
+
+    ' Waits, with the forms' messages handled, until the emulator has logged the line that begins so.
+    Public Shared Function WaitFor(start As String) As String
+        Dim limit As Date = Date.Now.AddSeconds(5)
+        Do
+            Application.DoEvents()
+            Dim found As String = Lines().FirstOrDefault(Function(line) line.StartsWith(start))
+            If found IsNot Nothing OrElse Date.Now > limit Then Return found
+            Thread.Sleep(20)
+        Loop
+    End Function
+
+    ' Runs an action that shows a message box, reads the box's text and closes it with its first button, as a user would.
+    Public Shared Function Answer(action As Action) As String
+        Dim text As String = Nothing
+        Dim user As New Thread(
+            Sub()
+                Dim limit As Date = Date.Now.AddSeconds(10)
+                While text Is Nothing AndAlso Date.Now < limit
+                    Thread.Sleep(100)
+                    For Each box As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                        If box.GetType().Name <> "MessageBoxForm" Then Continue For
+                        Dim fields As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+                        box.Invoke(Sub()
+                                       CType(box.GetType().GetField("buttons", fields).GetValue(box), Button())(0).PerformClick()
+                                   End Sub)
+                        text = CStr(box.GetType().GetField("msgbox_text", fields).GetValue(box))
+                    Next
+                End While
+            End Sub)
+        user.Start()
+        action()
+        user.Join()
+        Return text
+    End Function
+End Class
