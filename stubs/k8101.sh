@@ -11,8 +11,12 @@ set -e
 root=$(cd "$(dirname "$0")/.." && pwd)
 run=${K8101_RUN:-/tmp/k8101}
 mkdir -p "$run" "$root/stubs/bin"
-[ "$root/stubs/bin/libserialshim.so" -nt "$root/stubs/serialshim/serialshim.c" ] ||
-    LD_PRELOAD= gcc -shared -fPIC -O2 -o "$root/stubs/bin/libserialshim.so" "$root/stubs/serialshim/serialshim.c" -ldl
+for name in serialshim kernel32; do
+    [ "$root/stubs/bin/lib$name.so" -nt "$root/stubs/$name/$name.c" ] ||
+        LD_PRELOAD= gcc -shared -fPIC -O2 -o "$root/stubs/bin/lib$name.so" "$root/stubs/$name/$name.c" -ldl
+done
+# The registry's Run key, which Windows always has, in Mono's registry.
+mkdir -p ~/.mono/registry/CurrentUser/software/microsoft/windows/currentversion/run
 
 stop() {
     for name in emulator socat; do
@@ -34,10 +38,11 @@ emulator() {
     for _ in $(seq 100); do [ -s "$run/lcd.png" ] && [ "$run/lcd.png" -nt "$run/socat.pid" ] && break; sleep 0.1; done
 }
 
-# What a program needs here: the serial-line shim, the WMI setting naming the emulator's port
-# with the K8101's USB ids, and a display.
+# What a program needs here: the serial-line shim, kernel32's Sleep, the WMI setting naming
+# the emulator's port with the K8101's USB ids, and a display.
 export K8101_RUN="$run"
 export LD_PRELOAD="$root/stubs/bin/libserialshim.so"
+export LD_LIBRARY_PATH="$root/stubs/bin${LD_LIBRARY_PATH:+:$LD_LIBRARY_PATH}"
 export WMI_SERIAL_PORTS="$run/tty=USB\\VID_10CF&PID_8101\\5&2B1C3A7F&0&2"
 
 case "$1" in
@@ -48,6 +53,9 @@ case "$1" in
         if [ -z "$DISPLAY" ]; then
             Xvfb :99 -screen 0 1280x1024x24 >/dev/null 2>&1 &
             export DISPLAY=:99
+            sleep 1
+            # A system tray for the programs' tray icons.
+            trayer --edge top --align right --widthtype request --height 24 >/dev/null 2>&1 &
             sleep 1
         fi
         if [ "$1" = exec ]; then shift; exec "$@"; fi

@@ -38,6 +38,11 @@ Public Class Device
         End Using
     End Function
 
+    ' The same, for the frames only, without their checksums.
+    Public Shared Function Commands() As List(Of String)
+        Return Lines().Where(Function(line) line.Contains(" checksum=")).Select(Function(line) line.Substring(0, line.IndexOf(" checksum="))).ToList()
+    End Function
+
     Public Shared Sub Mark()
         Thread.Sleep(200)
         seen += Lines().Count

@@ -81,8 +81,7 @@ Public Class TestProgramTests
         Click(form.Contrast, form.cntrsttxtbx, "25")
         Click(form.Button11, form.Backlighttxtbx, "20")
         Assert.That(Device.WaitFor("Backlight 20"), [Is].Not.Null)
-        Assert.That(Device.Lines().Select(Function(line) line.Split(" "c)(0) & " " & line.Split(" "c)(1)),
-                    [Is].EqualTo({"Buzzer 3", "Contrast 25", "Backlight 20"}))
+        Assert.That(Device.Commands(), [Is].EqualTo({"Buzzer 3", "Contrast 25", "Backlight 20"}))
     End Sub
 
     <Test>
@@ -96,7 +95,7 @@ Public Class TestProgramTests
         Click(form.Button9, form.lnx1txtbx, "0", form.lny1txtbx, "63", form.lnx2txtbx, "127", form.lny2txtbx, "0")
         form.Button8.PerformClick()
         Assert.That(Device.WaitFor("EraseLine"), [Is].Not.Null)
-        Assert.That(Device.Lines().Select(Function(line) line.Substring(0, line.IndexOf(" checksum"))),
+        Assert.That(Device.Commands(),
                     [Is].EqualTo({"DrawSquare 0 0 10 10", "EraseSquare 0 0 10 10", "DrawPixel 100 40", "ErasePixel 100 40", "DrawLine 0 63 127 0", "EraseLine 0 63 127 0"}))
     End Sub
 
@@ -108,7 +107,7 @@ Public Class TestProgramTests
         form.ClearAllbtn.PerformClick()
         form.ClearAttbtn.PerformClick()
         Assert.That(Device.WaitFor("ClearAttributes"), [Is].Not.Null)
-        Assert.That(Device.Lines().Select(Function(line) line.Substring(0, line.IndexOf(" checksum"))),
+        Assert.That(Device.Commands(),
                     [Is].EqualTo({"Invert On", "Invert Off", "ClearAll", "ClearAttributes"}))
     End Sub
 

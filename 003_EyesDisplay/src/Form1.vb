@@ -272,7 +272,8 @@ Public Class Form1
 
     Private Sub HideShow()
        ' Only the Minimized and Normal states toggle. Any other state leaves the window as it is.
-       If Me.WindowState = FormWindowState.Minimized Then
+       ' A hidden window counts as minimized, as Windows keeps it: Mono reads its state as Normal.
+       If Me.WindowState = FormWindowState.Minimized Or Not Me.Visible Then
             Me.Show()
             Me.WindowState = FormWindowState.Normal
             HideToolStripMenuItem.Text = "Hide Eyes Display"

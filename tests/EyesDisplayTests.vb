@@ -1,0 +1,158 @@
+Imports System.Drawing
+Imports Eyes_Display
+Imports Microsoft.Win32
+
+' The Eyes Display's jobs, through its Form1 and the K8101 component against the emulator.
+Public Class EyesDisplayTests
+    Private Shared ReadOnly Images() As String = {"TopLeft", "TopCenter", "TopRight", "MiddleLeft", "MiddleCenter", "MiddleRight",
+                                                  "BottomLeft", "BottomCenter", "BottomRight", "LeftClick", "RightClick", "MiddleClick"}
+    Private form As Form1
+
+    ' The shipped images are blank: each gets as many black pixels as its place in the list, plus one, so the log tells them apart.
+    <OneTimeSetUp>
+    Public Sub DistinctImages()
+        For index As Integer = 0 To Images.Length - 1
+            Using image As New Bitmap(128, 64)
+                Using g As Graphics = Graphics.FromImage(image)
+                    g.Clear(Color.White)
+                End Using
+                For x As Integer = 0 To index
+                    image.SetPixel(x, 0, Color.Black)
+                Next
+                image.Save(Application.StartupPath & "/images/" & Images(index) & ".bmp", Imaging.ImageFormat.Bmp)
+            End Using
+        Next
+    End Sub
+
+    Private Shared Function Sent(image As String) As String
+        Return "DrawImage " & (Array.IndexOf(Images, image) + 1) & " pixels"
+    End Function
+
+    Private Sub Start()
+        Cursor.Position = New Point(10, 10)
+        Device.Mark()
+        form = New Form1()
+        form.Show()
+        Assert.That(Device.WaitFor(Sent("TopLeft")), [Is].Not.Null)
+    End Sub
+
+    <TearDown>
+    Public Sub Close()
+        form.Close()
+        Environment.SetEnvironmentVariable("WMI_SERIAL_PORTS", Device.Ports)
+    End Sub
+
+    <Test>
+    Public Sub StartConnectsWithBacklightAndTheSavedStartupMenu()
+        Eyes_Display.My.Settings.Startup = True
+        Start()
+        Assert.That(Device.Commands().Take(3),
+                    [Is].EqualTo({"Buzzer 1", "Backlight 255", "Backlight 255"}))
+        Assert.That(form.HideToolStripMenuItem.Text, [Is].EqualTo("Show Eyes Display"))
+        Assert.That({form.DisableRunOnStartup.Available, form.RunOnStartup.Available}, [Is].EqualTo({True, False}))
+        form.DisableRunOnStartup.PerformClick()
+    End Sub
+
+    <Test>
+    Public Sub WithoutDeviceSaysSoAndEnds()
+        Environment.SetEnvironmentVariable("WMI_SERIAL_PORTS", "")
+        form = New Form1()
+        Dim text As String = Device.Answer(Sub()
+                                               Try
+                                                   form.Show()
+                                               Catch ex As ObjectDisposedException
+                                               End Try
+                                           End Sub)
+        Assert.That(text, Does.StartWith("No device detected!"))
+        Assert.That(form.IsDisposed, [Is].True)
+        ' Load goes on after its Close and starts the timer of the closed form, which the program's end would stop.
+        form.Timer1.Stop()
+    End Sub
+
+    <Test>
+    Public Sub EyesFollowThePointerAndAreSentOncePerChange()
+        Start()
+        Dim bounds As Rectangle = form.GetBoundsRect()
+        Cursor.Position = New Point(bounds.Right + 10, bounds.Bottom + 10)
+        Assert.That(Device.WaitFor(Sent("BottomRight")), [Is].Not.Null)
+        Threading.Thread.Sleep(300)
+        Application.DoEvents()
+        Assert.That(form.lblPosition.Text, [Is].EqualTo("BottomRight"))
+        Assert.That(Device.Lines().Where(Function(line) line.StartsWith("DrawImage")).Count(), [Is].EqualTo(2))
+        Assert.That(Device.Lines().Last(), Does.StartWith("Backlight 255"))
+    End Sub
+
+    <Test>
+    Public Sub HeldButtonSendsItsImageWithBacklightOff()
+        Start()
+        Dim centre As Point = form.PointToScreen(New Point(form.ClientSize.Width \ 2, form.ClientSize.Height \ 2))
+        Device.Mark()
+        Process.Start("xdotool", String.Format("mousemove {0} {1} mousedown 3", centre.X, centre.Y)).WaitForExit()
+        Dim found As String = Device.WaitFor(Sent("RightClick"))
+        Process.Start("xdotool", "mouseup 3").WaitForExit()
+        Assert.That(found, [Is].Not.Null)
+        Assert.That(Device.WaitFor("Backlight 0"), [Is].Not.Null)
+        Assert.That(form.lblMouseRight.Text, [Is].EqualTo("Down"))
+    End Sub
+
+    <Test>
+    Public Sub ShortPressFlashesThenShowsTheEyes()
+        Start()
+        Device.Mark()
+        Device.Press("short")
+        Assert.That(Device.WaitFor(Sent("TopLeft")), [Is].Not.Null)
+        Dim commands As List(Of String) = Device.Commands()
+        Assert.That(commands.Take(2), [Is].EqualTo({Sent("MiddleClick"), "Buzzer 20"}))
+        Assert.That(commands.Where(Function(line) line = "Backlight 0").Count(), [Is].EqualTo(11))
+    End Sub
+
+    <Test>
+    Public Sub LongPressAndMenuItemShowAndHideTheWindow()
+        Start()
+        form.HideToolStripMenuItem.PerformClick()
+        Assert.That(form.Visible, [Is].False)
+        Assert.That(form.HideToolStripMenuItem.Text, [Is].EqualTo("Show Eyes Display"))
+        Device.Press("long")
+        Dim limit As Date = Date.Now.AddSeconds(5)
+        While Not form.Visible AndAlso Date.Now < limit
+            Application.DoEvents()
+        End While
+        Assert.That(form.Visible, [Is].True)
+        Assert.That(form.HideToolStripMenuItem.Text, [Is].EqualTo("Hide Eyes Display"))
+    End Sub
+
+    <Test>
+    Public Sub RunOnStartupWritesTheRunValueAndDisableRemovesIt()
+        Start()
+        Dim run As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run")
+        form.RunOnStartup.PerformClick()
+        Assert.That(run.GetValue("Eyes Display"), [Is].EqualTo("""" & Application.ExecutablePath & """"))
+        Assert.That(Eyes_Display.My.Settings.Startup, [Is].True)
+        form.DisableRunOnStartup.PerformClick()
+        Assert.That(run.GetValue("Eyes Display"), [Is].Null)
+        Assert.That(Eyes_Display.My.Settings.Startup, [Is].False)
+        Assert.That({form.DisableRunOnStartup.Available, form.RunOnStartup.Available}, [Is].EqualTo({False, True}))
+    End Sub
+
+    <Test>
+    Public Sub ExitSaysByeByeWithBacklight5()
+        Start()
+        Device.Mark()
+        form.ExitToolStripMenuItem.PerformClick()
+        Assert.That(Device.WaitFor("Backlight 5"), [Is].Not.Null)
+        Assert.That(Device.Commands(),
+                    [Is].EqualTo({"ClearAll", "DrawText Large x1=43 y1=25 x2=128 ""Bye Bye!""", "Backlight 5"}))
+        Assert.That(form.Display.Connected(), [Is].False)
+    End Sub
+
+    ' Around the rectangle, corners come before the sides, and a pointer on an edge counts as inside.
+    <TestCase(50, 50, "TopLeft"), TestCase(200, 50, "TopCenter"), TestCase(350, 50, "TopRight"),
+     TestCase(50, 150, "MiddleLeft"), TestCase(200, 150, "MiddleCenter"), TestCase(350, 150, "MiddleRight"),
+     TestCase(50, 250, "BottomLeft"), TestCase(200, 250, "BottomCenter"), TestCase(350, 250, "BottomRight"),
+     TestCase(100, 100, "MiddleCenter"), TestCase(300, 200, "MiddleCenter")>
+    Public Sub CursorPositionAroundTheRectangle(x As Integer, y As Integer, expected As String)
+        form = New Form1()
+        Cursor.Position = New Point(x, y)
+        Assert.That(form.GetCursorPosition(New Rectangle(100, 100, 200, 100)).ToString(), [Is].EqualTo(expected))
+    End Sub
+End Class
