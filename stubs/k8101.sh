@@ -2,10 +2,13 @@
 # Starts the stand-ins that this machine needs in place of the K8101 on USB, and the programs
 # with them (see README.md):
 #   stubs/k8101.sh run PROGRAM [--no-emulator]  start 002, 003, 005 or 007 with the emulator
+#                                               (and 002 with the POP3 server)
 #   stubs/k8101.sh emulator                     start socat's pty pair and the device emulator
 #   stubs/k8101.sh press short|long             press the emulated button
 #   stubs/k8101.sh stop                         stop the emulator and socat
 #   stubs/k8101.sh exec COMMAND...              run a command with what the programs need
+#   stubs/k8101.sh pop3                         start the POP3 server on 127.0.0.1:1110
+#   stubs/k8101.sh mail USER FILE               put a message (a file in RFC 822 form) in USER's box
 # The emulator's log and LCD picture: $K8101_RUN/emulator.log and lcd.png (/tmp/k8101 by default).
 set -e
 root=$(cd "$(dirname "$0")/.." && pwd)
@@ -45,7 +48,24 @@ export LD_PRELOAD="$root/stubs/bin/libserialshim.so"
 export LD_LIBRARY_PATH="$root/stubs/bin${LD_LIBRARY_PATH:+:$LD_LIBRARY_PATH}"
 export WMI_SERIAL_PORTS="$run/tty=USB\\VID_10CF&PID_8101\\5&2B1C3A7F&0&2"
 
+pop3() {
+    [ -f "$run/dovecot/master.pid" ] && kill -0 "$(cat "$run/dovecot/master.pid")" 2>/dev/null && return
+    mkdir -p "$run/dovecot/state" "$run/mail"
+    chown nobody:nogroup "$run/mail"
+    sed -e "s|@RUN@|$run|g" -e "s|@ROOT@|$root|g" "$root/stubs/dovecot/dovecot.conf" > "$run/dovecot.conf"
+    dovecot -c "$run/dovecot.conf"
+}
+
+mail() {
+    box="$run/mail/$1"
+    mkdir -p "$box/new" "$box/cur" "$box/tmp"
+    cp "$2" "$box/new/$(date +%s%N).k8101"
+    chown -R nobody:nogroup "$box"
+}
+
 case "$1" in
+    pop3) pop3 ;;
+    mail) mail "$2" "$3" ;;
     emulator) emulator ;;
     stop) stop ;;
     press) echo "$2" > "$run/button" ;;
@@ -60,9 +80,10 @@ case "$1" in
         fi
         if [ "$1" = exec ]; then shift; exec "$@"; fi
         if [ "$3" = "--no-emulator" ]; then stop; else emulator; fi
+        if [ "$2" = 002 ]; then pop3; fi
         exe=$(ls "$root/$2"_*/src/bin/Debug/net48/*.exe | head -n 1)
         cd "$(dirname "$exe")"
         exec mono "$exe"
         ;;
-    *) sed -n '2,9p' "$0"; exit 2 ;;
+    *) sed -n '2,12p' "$0"; exit 2 ;;
 esac

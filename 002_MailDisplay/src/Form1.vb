@@ -129,8 +129,8 @@ Public Class Form1
 
             ' The menu text doubles as the backlight state. BacklightON_Click compares it with
             ' these exact strings, so any wording change must match there.
-            If My.Settings.Backlight = False Then Display.Backlight(0) : BacklightON.Text = "Backlight ON"
-            If My.Settings.Backlight = True Then Display.Backlight(255) : BacklightON.Text = "Backlight OFF"
+            If My.Settings.BacklightSaved = False Then Display.Backlight(0) : BacklightON.Text = "Backlight ON"
+            If My.Settings.BacklightSaved = True Then Display.Backlight(255) : BacklightON.Text = "Backlight OFF"
 
             ' Only one of the two startup menu items is visible at a time.
             If My.Settings.Startup = True Then DisableRunOnStartup.Visible = True : RunOnStartup.Visible = False
@@ -306,7 +306,8 @@ Public Class Form1
         ConnectToServer()
     End Sub
     Private Sub HideToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HideToolStripMenuItem.Click
-        If Me.WindowState = FormWindowState.Minimized Then
+        ' A hidden window counts as minimized, as Windows keeps it: Mono reads its state as Normal.
+        If Me.WindowState = FormWindowState.Minimized Or Not Me.Visible Then
             Me.Show()
             Me.WindowState = FormWindowState.Normal
             HideToolStripMenuItem.Text = "Hide Mail Display"
@@ -338,11 +339,11 @@ Public Class Form1
         If BacklightON.Text = "Backlight ON" Then
             Display.Backlight(255)
             BacklightON.Text = "Backlight OFF"
-            My.Settings.Backlight = True
+            My.Settings.BacklightSaved = True
         ElseIf BacklightON.Text = "Backlight OFF" Then
             Display.Backlight(0)
             BacklightON.Text = "Backlight ON"
-            My.Settings.Backlight = False
+            My.Settings.BacklightSaved = False
         End If
         My.Settings.Save()
     End Sub
