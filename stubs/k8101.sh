@@ -33,7 +33,7 @@ stop() {
 
 emulator() {
     stop
-    socat pty,raw,echo=0,link="$run/tty" pty,raw,echo=0,link="$run/device" &
+    socat pty,raw,echo=0,link="$run/tty" pty,raw,echo=0,link="$run/device" >/dev/null 2>&1 &
     echo $! > "$run/socat.pid"
     for _ in $(seq 50); do [ -e "$run/device" ] && break; sleep 0.1; done
     [ -p "$run/button" ] || mkfifo "$run/button"
@@ -56,7 +56,7 @@ pop3() {
     mkdir -p "$run/dovecot/state" "$run/mail"
     chown nobody:nogroup "$run/mail"
     sed -e "s|@RUN@|$run|g" -e "s|@ROOT@|$root|g" "$root/stubs/dovecot/dovecot.conf" > "$run/dovecot.conf"
-    dovecot -c "$run/dovecot.conf"
+    dovecot -c "$run/dovecot.conf" </dev/null >/dev/null 2>&1
 }
 
 mail() {
