@@ -1,3 +1,4 @@
+Imports System.Drawing
 Imports System.IO
 Imports System.Reflection
 Imports System.Threading
@@ -57,6 +58,26 @@ Public Class Device
             If found IsNot Nothing OrElse Date.Now > limit Then Return found
             Thread.Sleep(20)
         Loop
+    End Function
+
+    ' The programs' images are blank: each named one gets as many black pixels as its place in the list, plus one, so the log tells them apart.
+    Public Shared Sub DistinctImages(names() As String)
+        For index As Integer = 0 To names.Length - 1
+            Using image As New Bitmap(128, 64)
+                Using g As Graphics = Graphics.FromImage(image)
+                    g.Clear(Color.White)
+                End Using
+                For x As Integer = 0 To index
+                    image.SetPixel(x, 0, Color.Black)
+                Next
+                image.Save(Application.StartupPath & "/images/" & names(index) & ".bmp", Imaging.ImageFormat.Bmp)
+            End Using
+        Next
+    End Sub
+
+    ' The line the emulator logs for one of those images.
+    Public Shared Function Sent(names() As String, image As String) As String
+        Return "DrawImage " & (Array.IndexOf(names, image) + 1) & " pixels"
     End Function
 
     ' Runs an action that shows a message box, reads the box's text and closes it with its first button, as a user would.

@@ -8,24 +8,13 @@ Public Class EyesDisplayTests
                                                   "BottomLeft", "BottomCenter", "BottomRight", "LeftClick", "RightClick", "MiddleClick"}
     Private form As Form1
 
-    ' The shipped images are blank: each gets as many black pixels as its place in the list, plus one, so the log tells them apart.
     <OneTimeSetUp>
     Public Sub DistinctImages()
-        For index As Integer = 0 To Images.Length - 1
-            Using image As New Bitmap(128, 64)
-                Using g As Graphics = Graphics.FromImage(image)
-                    g.Clear(Color.White)
-                End Using
-                For x As Integer = 0 To index
-                    image.SetPixel(x, 0, Color.Black)
-                Next
-                image.Save(Application.StartupPath & "/images/" & Images(index) & ".bmp", Imaging.ImageFormat.Bmp)
-            End Using
-        Next
+        Device.DistinctImages(Images)
     End Sub
 
     Private Shared Function Sent(image As String) As String
-        Return "DrawImage " & (Array.IndexOf(Images, image) + 1) & " pixels"
+        Return Device.Sent(Images, image)
     End Function
 
     Private Sub Start()
