@@ -80,6 +80,18 @@ Public Class Device
         Return "DrawImage " & (Array.IndexOf(names, image) + 1) & " pixels"
     End Function
 
+    ' Shows the form with no K8101 among this machine's serial ports, and returns the text of the message box that it meets.
+    ' The programs that end then close the form inside Load, which Mono answers with an ObjectDisposedException from Show.
+    Public Shared Function ShowWithoutDevice(form As Form) As String
+        Environment.SetEnvironmentVariable("WMI_SERIAL_PORTS", "COM1=ACPI\PNP0501\1")
+        Return Answer(Sub()
+                          Try
+                              form.Show()
+                          Catch ex As ObjectDisposedException
+                          End Try
+                      End Sub)
+    End Function
+
     ' Runs an action that shows a message box, reads the box's text and closes it with its first button, as a user would.
     Public Shared Function Answer(action As Action) As String
         Dim text As String = Nothing

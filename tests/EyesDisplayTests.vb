@@ -44,15 +44,8 @@ Public Class EyesDisplayTests
 
     <Test>
     Public Sub WithoutDeviceSaysSoAndEnds()
-        Environment.SetEnvironmentVariable("WMI_SERIAL_PORTS", "")
         form = New Form1()
-        Dim text As String = Device.Answer(Sub()
-                                               Try
-                                                   form.Show()
-                                               Catch ex As ObjectDisposedException
-                                               End Try
-                                           End Sub)
-        Assert.That(text, Does.StartWith("No device detected!"))
+        Assert.That(Device.ShowWithoutDevice(form), Does.StartWith("No device detected!"))
         Assert.That(form.IsDisposed, [Is].True)
         ' Load goes on after its Close and starts the timer of the closed form, which the program's end would stop.
         form.Timer1.Stop()

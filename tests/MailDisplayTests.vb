@@ -205,15 +205,8 @@ Public Class MailDisplayTests
 
     <Test>
     Public Sub WithoutDeviceSaysSoAndEnds()
-        Environment.SetEnvironmentVariable("WMI_SERIAL_PORTS", "")
         form = New Form1()
-        Dim text As String = Device.Answer(Sub()
-                                               Try
-                                                   form.Show()
-                                               Catch ex As ObjectDisposedException
-                                               End Try
-                                           End Sub)
-        Assert.That(text, Does.StartWith("No device detected!"))
+        Assert.That(Device.ShowWithoutDevice(form), Does.StartWith("No device detected!"))
         Assert.That(form.IsDisposed, [Is].True)
     End Sub
 End Class

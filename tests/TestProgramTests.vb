@@ -41,9 +41,8 @@ Public Class TestProgramTests
 
     <Test>
     Public Sub WithoutDeviceSaysSoAndConnectsLater()
-        Environment.SetEnvironmentVariable("WMI_SERIAL_PORTS", "COM1=ACPI\PNP0501\1")
         form = New Form1()
-        Assert.That(Device.Answer(AddressOf form.Show), Does.StartWith("No device detected!"))
+        Assert.That(Device.ShowWithoutDevice(form), Does.StartWith("No device detected!"))
         Assert.That(form.Visible, [Is].True)
         Environment.SetEnvironmentVariable("WMI_SERIAL_PORTS", Device.Ports)
         Device.Mark()
