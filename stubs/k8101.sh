@@ -51,8 +51,11 @@ export LD_LIBRARY_PATH="$root/stubs/bin${LD_LIBRARY_PATH:+:$LD_LIBRARY_PATH}"
 export TWITTER_API_URL=http://127.0.0.1:8102
 export WMI_SERIAL_PORTS="$run/tty=USB\\VID_10CF&PID_8101\\5&2B1C3A7F&0&2"
 
+# Whether a server answers on this port of 127.0.0.1 (a pid or log left by an earlier run proves nothing).
+listening() { (: < "/dev/tcp/127.0.0.1/$1") 2>/dev/null; }
+
 pop3() {
-    [ -f "$run/dovecot/master.pid" ] && kill -0 "$(cat "$run/dovecot/master.pid")" 2>/dev/null && return
+    listening 1110 && return
     mkdir -p "$run/dovecot/state" "$run/mail"
     chown nobody:nogroup "$run/mail"
     sed -e "s|@RUN@|$run|g" -e "s|@ROOT@|$root|g" "$root/stubs/dovecot/dovecot.conf" > "$run/dovecot.conf"
@@ -67,11 +70,10 @@ mail() {
 }
 
 twitter() {
-    [ -f "$run/twitter.pid" ] && kill -0 "$(cat "$run/twitter.pid")" 2>/dev/null && return
+    listening 8102 && return
     [ -f "$run/timeline.json" ] || echo '[]' > "$run/timeline.json"
-    mono "$root/stubs/TwitterServer/bin/Debug/net48/TwitterServer.exe" http://127.0.0.1:8102/ "$run/timeline.json" k8101_tester >> "$run/twitter.log" 2>&1 &
-    echo $! > "$run/twitter.pid"
-    for _ in $(seq 50); do grep -q Listening "$run/twitter.log" 2>/dev/null && break; sleep 0.1; done
+    mono "$root/stubs/TwitterServer/bin/Debug/net48/TwitterServer.exe" http://127.0.0.1:8102/ "$run/timeline.json" k8101_tester > "$run/twitter.log" 2>&1 &
+    for _ in $(seq 300); do listening 8102 && break; sleep 0.1; done
 }
 
 case "$1" in
