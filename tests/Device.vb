@@ -80,6 +80,13 @@ Public Class Device
         Return "DrawImage " & (Array.IndexOf(names, image) + 1) & " pixels"
     End Function
 
+    ' The main form as the program's own start (its My.MyApplication) creates it, with what that start joins to it.
+    Public Shared Function MainForm(program As ApplicationServices.WindowsFormsApplicationBase) As Form
+        Dim members As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+        program.GetType().GetMethod("OnCreateMainForm", members).Invoke(program, Nothing)
+        Return CType(program.GetType().GetProperty("MainForm", members).GetValue(program), Form)
+    End Function
+
     ' Shows the form with no K8101 among this machine's serial ports, and returns the text of the message box that it meets.
     ' The programs that end then close the form inside Load, which Mono answers with an ObjectDisposedException from Show.
     Public Shared Function ShowWithoutDevice(form As Form) As String

@@ -17,10 +17,10 @@ Public Class EyesDisplayTests
         Return Device.Sent(Images, image)
     End Function
 
-    Private Sub Start()
+    Private Sub Start(Optional created As Form1 = Nothing)
         Cursor.Position = New Point(10, 10)
         Device.Mark()
-        form = New Form1()
+        form = If(created, New Form1())
         form.Show()
         Assert.That(Device.WaitFor(Sent("TopLeft")), [Is].Not.Null)
     End Sub
@@ -117,14 +117,17 @@ Public Class EyesDisplayTests
     End Sub
 
     <Test>
-    Public Sub ExitSaysByeByeWithBacklight5()
-        Start()
+    Public Sub ExitSaysByeByeWithBacklight5AndRemovesTheTrayIcon()
+        Start(Device.MainForm(New Eyes_Display.My.MyApplication()))
+        Dim iconRemoved As Boolean = False
+        AddHandler form.NotifyIcon1.Disposed, Sub() iconRemoved = True
         Device.Mark()
         form.ExitToolStripMenuItem.PerformClick()
         Assert.That(Device.WaitFor("Backlight 5"), [Is].Not.Null)
         Assert.That(Device.Commands(),
                     [Is].EqualTo({"ClearAll", "DrawText Large x1=43 y1=25 x2=128 ""Bye Bye!""", "Backlight 5"}))
         Assert.That(form.Display.Connected(), [Is].False)
+        Assert.That(iconRemoved, [Is].True)
     End Sub
 
     ' Around the rectangle, corners come before the sides, and a pointer on an edge counts as inside.

@@ -36,9 +36,9 @@ Public Class MailDisplayTests
         Threading.Thread.Sleep(10)
     End Sub
 
-    Private Sub Start()
+    Private Sub Start(Optional created As Form1 = Nothing)
         Device.Mark()
-        form = New Form1()
+        form = If(created, New Form1())
         form.Show()
         Assert.That(Device.WaitFor(Sent("open")), [Is].Not.Null)
     End Sub
@@ -195,12 +195,15 @@ Public Class MailDisplayTests
     End Sub
 
     <Test>
-    Public Sub ExitSaysByeByeWithBacklight5()
-        Start()
+    Public Sub ExitSaysByeByeWithBacklight5AndRemovesTheTrayIcon()
+        Start(Device.MainForm(New Mail_Display.My.MyApplication()))
+        Dim iconRemoved As Boolean = False
+        AddHandler form.NotifyIcon1.Disposed, Sub() iconRemoved = True
         Device.Mark()
         form.ExitToolStripMenuItem.PerformClick()
         Assert.That(Device.WaitFor("Backlight 5"), [Is].Not.Null)
         Assert.That(Device.Commands(), [Is].EqualTo({"ClearAll", "DrawText Large x1=43 y1=25 x2=128 ""Bye Bye!""", "Backlight 5"}))
+        Assert.That(iconRemoved, [Is].True)
     End Sub
 
     <Test>
