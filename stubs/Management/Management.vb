@@ -11,11 +11,9 @@ Namespace System.Management
     End Class
 
     Public Class ManagementScope
-        Public ReadOnly Property Path As String
         Public ReadOnly Property Options As New ConnectionOptions
 
         Public Sub New(path As String)
-            Me.Path = path
         End Sub
     End Class
 

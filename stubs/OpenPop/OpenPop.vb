@@ -52,11 +52,9 @@ Namespace OpenPop.Mime.Header
 
     Public Class RfcMailAddress
         Public ReadOnly Property DisplayName As String
-        Public ReadOnly Property Address As String
 
         Friend Sub New(mailbox As MailboxAddress)
             DisplayName = If(mailbox.Name, "")
-            Address = mailbox.Address
         End Sub
     End Class
 

@@ -54,7 +54,7 @@ Module TwitterServer
                     pins.Remove(oauth("oauth_token"))
                     Dim token As String = NewToken()
                     accessTokens.Add(token)
-                    Return "oauth_token=" & token & "&oauth_token_secret=" & NewToken() & "&user_id=8101&screen_name=" & screenName
+                    Return "oauth_token=" & token & "&oauth_token_secret=" & NewToken() & "&screen_name=" & screenName
                 End If
             Case "GET /1.1/statuses/home_timeline.json"
                 If oauth.ContainsKey("oauth_token") AndAlso accessTokens.Contains(oauth("oauth_token")) Then
