@@ -99,6 +99,34 @@ Public Class MailDisplayTests
     End Sub
 
     <Test>
+    Public Sub MovesWithoutASessionDoNothing()
+        Start()
+        Device.Mark()
+        For Each button As Button In {form.Button3, form.Button4, form.Button1, form.Button2}
+            button.PerformClick()
+        Next
+        Threading.Thread.Sleep(500)
+        Assert.That({form.selectedlbl.Text, form.subjectlbl.Text}, [Is].EqualTo({" ", "    "}))
+        Assert.That(Device.Lines(), [Is].Empty)
+    End Sub
+
+    <Test>
+    Public Sub ADroppedSessionIsClosedAndTheRefreshConnectsAgain()
+        Start()
+        ConnectAs("reader", "secret")
+        Process.Start("pkill", "-x pop3").WaitForExit()
+        Dim limit As Date = Date.Now.AddSeconds(5)
+        While Not form.connecbtn.Enabled AndAlso Date.Now < limit
+            Application.DoEvents()
+        End While
+        Assert.That({form.connecbtn.Enabled, form.disconnecbtn.Enabled}, [Is].EqualTo({True, False}))
+        Device.Mark()
+        form.Timer1.Interval = 200
+        Assert.That(Device.WaitFor(Sent("small")), [Is].Not.Null)
+        form.Timer1.Stop()
+    End Sub
+
+    <Test>
     Public Sub WrongPasswordShowsTheFailureAndTheNoMailImage()
         Start()
         Assert.That(Device.Answer(Sub() ConnectAs("reader", "wrong")), [Is].EqualTo("Something went wrong! Unable to connect to the mail server"))

@@ -185,9 +185,9 @@ Public Class Form1
             Authenticate()
             RefreshTotal()
             ' Holdmessage is only set by Timer1_Tick, so on the first connect it is still 0 and
-            ' any non-empty mailbox plays the new-mail sequence. Any change in count triggers it,
-            ' a drop as well as a rise.
-            If Holdmessage <> TotalMessage Then 'test if total number of messages have increased (if true, show new mail)
+            ' any non-empty mailbox plays the new-mail sequence. Only a rise in the count triggers
+            ' it; mail deleted between two polls does not.
+            If Holdmessage < TotalMessage Then 'test if total number of messages have increased (if true, show new mail)
                 Display.Buzzer(5)
                 Display.ClearAll()
                 Display.DrawImage(Application.StartupPath & "/images/incoming.bmp")
@@ -214,10 +214,16 @@ Public Class Form1
         Me.Cursor = Cursors.Arrow
     End Sub
     Private Sub DisconnectFromServer()
-        Client.Disconnect()
+        ' The session may be closed already (a manual disconnect or a failed reconnect before a
+        ' refresh) or dropped by the server; either way the client is left disconnected.
+        Try
+            Client.Disconnect()
+        Catch ex As Exception
+
+        End Try
     End Sub
     Private Sub GetOlder() 'get the last message (minus 1) and show it on the screen, same for all below but in different ways
-        If ZeroMessages = False Then
+        If ZeroMessages = False And Client.Connected Then
             SelectedMessage -= 1
             ' This clamps at 1, so repeated Older presses stay on message 1.
             If SelectedMessage <= 1 Then SelectedMessage = 1
@@ -226,14 +232,14 @@ Public Class Form1
         End If
     End Sub
     Private Sub GetOldest()
-        If ZeroMessages = False Then
+        If ZeroMessages = False And Client.Connected Then
             SelectedMessage = 1
             GetShow()
             DisplayStuff()
         End If
     End Sub
     Private Sub GetNewer()
-        If ZeroMessages = False Then
+        If ZeroMessages = False And Client.Connected Then
             SelectedMessage += 1
             ' This clamps at TotalMessage, so Newer never asks the server for a number past the
             ' count.
@@ -245,7 +251,7 @@ Public Class Form1
         End If
     End Sub
     Private Sub GetNewest()
-        If ZeroMessages = False Then
+        If ZeroMessages = False And Client.Connected Then
             ' Newest asks the server for a fresh count rather than reusing TotalMessage, so it
             ' needs an open session.
             RefreshTotal()
@@ -351,7 +357,13 @@ Public Class Form1
         ' Timer2 ticks every 1000 ms and sends NOOP while a session is open. The Connect and
         ' Disconnect buttons follow the client state with up to one second of lag.
         If Client.Connected = True Then
-            Client.NoOperation()
+            ' A session that the server dropped fails its NOOP and is closed, so that the next
+            ' tick offers Connect again.
+            Try
+                Client.NoOperation()
+            Catch ex As Exception
+                DisconnectFromServer()
+            End Try
             connecbtn.Enabled = False
             disconnecbtn.Enabled = True
         Else
@@ -387,7 +399,9 @@ Public Class Form1
     Private Sub RunOnStartup_Click(sender As System.Object, e As System.EventArgs) Handles RunOnStartup.Click
         ' The path is quoted so that an install path containing spaces still starts. The value
         ' name must match the one deleted in DisableRunOnStartup_Click.
-        My.Computer.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion").OpenSubKey("Run", True).SetValue("Mail Display", Chr(34) & Application.ExecutablePath & Chr(34))
+        Using versionkey As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion"), runkey As Microsoft.Win32.RegistryKey = versionkey.OpenSubKey("Run", True)
+            runkey.SetValue("Mail Display", Chr(34) & Application.ExecutablePath & Chr(34))
+        End Using
         RunOnStartup.Visible = False
         DisableRunOnStartup.Visible = True
         My.Settings.Startup = True
@@ -395,7 +409,9 @@ Public Class Form1
     End Sub
     Private Sub DisableRunOnStartup_Click(sender As System.Object, e As System.EventArgs) Handles DisableRunOnStartup.Click
         Try
-            My.Computer.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion").OpenSubKey("Run", True).DeleteValue("Mail Display")
+            Using versionkey As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion"), runkey As Microsoft.Win32.RegistryKey = versionkey.OpenSubKey("Run", True)
+                runkey.DeleteValue("Mail Display")
+            End Using
             DisableRunOnStartup.Visible = False
             RunOnStartup.Visible = True
             My.Settings.Startup = False

@@ -42,8 +42,10 @@ Namespace OpenPop.Pop3
             client.NoOp()
         End Sub
 
+        ' As the library does, a client that is not connected refuses to disconnect.
         Public Sub Disconnect()
-            If client.IsConnected Then client.Disconnect(True)
+            If Not client.IsConnected Then Throw New InvalidOperationException("The client is not connected.")
+            client.Disconnect(True)
         End Sub
     End Class
 End Namespace
