@@ -47,8 +47,7 @@ Public Class EyesDisplayTests
         form = New Form1()
         Assert.That(Device.ShowWithoutDevice(form), Does.StartWith("No device detected!"))
         Assert.That(form.IsDisposed, [Is].True)
-        ' Load goes on after its Close and starts the timer of the closed form, which the program's end would stop.
-        form.Timer1.Stop()
+        Assert.That(form.Timer1.Enabled, [Is].False)
     End Sub
 
     <Test>

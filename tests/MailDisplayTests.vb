@@ -236,8 +236,16 @@ Public Class MailDisplayTests
 
     <Test>
     Public Sub WithoutDeviceSaysSoAndEnds()
+        Mail_Display.My.Settings.Saved = True
+        Mail_Display.My.Settings.AutoCon = True
+        Mail_Display.My.Settings.Pop = "127.0.0.1"
+        Mail_Display.My.Settings.Port = "1110"
+        Mail_Display.My.Settings.Username = "reader"
+        Mail_Display.My.Settings.Password = "secret"
         form = New Form1()
         Assert.That(Device.ShowWithoutDevice(form), Does.StartWith("No device detected!"))
         Assert.That(form.IsDisposed, [Is].True)
+        ' No saved account is connected: the refresh timer starts only after a connection.
+        Assert.That(form.Timer1.Enabled, [Is].False)
     End Sub
 End Class

@@ -35,6 +35,9 @@ Public Class Form1
         Timer2.Start()
 
         Start() 'chech if show is connected
+        ' Without a device Connect has closed the form, so no settings are loaded and no server
+        ' is connected.
+        If Not Display.Connected() Then Exit Sub
         ' CheckSavedSettings must run before ConnectToServer, because ConnectToServer calls Save
         ' and would otherwise overwrite the stored account with the empty textboxes.
         CheckSavedSettings()

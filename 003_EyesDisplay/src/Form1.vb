@@ -20,6 +20,8 @@ Public Class Form1
     Private Sub Form1_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         '' Connect to device
         Start()
+        ' Without a device Connect has closed the form, so nothing more is started.
+        If Not Display.Connected() Then Exit Sub
 
         ' Exactly one of the two startup menu items is visible, following the saved setting.
         If My.Settings.Startup = True Then
@@ -294,7 +296,9 @@ Public Class Form1
 
     Private Sub DisableRunOnStartup_Click(sender As System.Object, e As System.EventArgs) Handles DisableRunOnStartup.Click
         Try
-            My.Computer.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion").OpenSubKey("Run", True).DeleteValue("Eyes Display")
+            Using versionkey As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion"), runkey As Microsoft.Win32.RegistryKey = versionkey.OpenSubKey("Run", True)
+                runkey.DeleteValue("Eyes Display")
+            End Using
             DisableRunOnStartup.Visible = False
             RunOnStartup.Visible = True
             My.Settings.Startup = False
@@ -311,11 +315,11 @@ Public Class Form1
     End Sub
 
     Private Sub RunOnStartup_Click(sender As System.Object, e As System.EventArgs) Handles RunOnStartup.Click
-        Dim keyname2 As Microsoft.Win32.RegistryKey
-        keyname2 = My.Computer.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion").OpenSubKey("Run", True)
-        ' The path is quoted so Windows can start the program from a folder whose path contains
-        ' spaces.
-        keyname2.SetValue("Eyes Display", Chr(34) & System.Windows.Forms.Application.ExecutablePath() & Chr(34))
+        Using versionkey As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion"), keyname2 As Microsoft.Win32.RegistryKey = versionkey.OpenSubKey("Run", True)
+            ' The path is quoted so Windows can start the program from a folder whose path contains
+            ' spaces.
+            keyname2.SetValue("Eyes Display", Chr(34) & System.Windows.Forms.Application.ExecutablePath() & Chr(34))
+        End Using
         RunOnStartup.Visible = False
         DisableRunOnStartup.Visible = True
         My.Settings.Startup = True
