@@ -99,6 +99,17 @@ Public Class TestProgramTests
     End Sub
 
     <Test>
+    Public Sub ValuesThatAreNoByteAreRefusedAndNothingSent()
+        Start()
+        For Each refused As Action In New Action() {Sub() Click(form.Button4, form.sqx1txtbx, "300"), Sub() Click(form.Datebtn, form.x1txtbx, "five"),
+                                                     Sub() Click(form.Button2, form.Buzzertxtbx, "999")}
+            Assert.That(Device.Answer(refused), [Is].EqualTo("Enter whole numbers from 0 to 255."))
+        Next
+        Threading.Thread.Sleep(500)
+        Assert.That(Device.Lines(), [Is].Empty)
+    End Sub
+
+    <Test>
     Public Sub InvertAndClearButtonsSendTheirCommands()
         Start()
         form.btnInvertON.PerformClick()

@@ -7,8 +7,8 @@ Public Class Form1
     Private DateString As String 'String for drawing date
     Private SendDateBig As Boolean 'Boolean to determine if small or big date needs to be displayed
     ''' <summary>
-    ''' These are Byte fields, so every parsed coordinate must be 0 to 255. Int32.Parse throws on
-    ''' text that is not a number, and the narrowing to Byte throws on, for example, 300.
+    ''' These are Byte fields, so every parsed coordinate must be 0 to 255. Other text, such as 300
+    ''' or a word, is refused with a message by the button that reads it (see WrongValue).
     ''' </summary>
     Private x1, y1, x2, y2, w, h As Byte 'Object coordinates
 
@@ -50,6 +50,12 @@ Public Class Form1
         End Try
     End Sub
 
+    'Function: 'WrongValue'
+    'This function tells the user that a value box holds no whole number from 0 to 255; nothing is sent
+    Private Sub WrongValue()
+        MsgBox("Enter whole numbers from 0 to 255.", MsgBoxStyle.Exclamation, "Wrong Value")
+    End Sub
+
     'Function: 'Timer1_Tick'
     'This function sets the label text on every tick to the current date and time
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
@@ -74,9 +80,14 @@ Public Class Form1
     'Function: 'Datebtn_Click'
     'This function retrieves the x1, y1 and x2 coordinates and sends them with the Datestring to the 'K8101.Drawtext' function to display the Datestring text on the device with a big font size
     Private Sub Datebtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Datebtn.Click
-        x1 = Int32.Parse(x1txtbx.Text)
-        y1 = Int32.Parse(y1txtbx.Text)
-        x2 = Int32.Parse(x2txtbx.Text)
+        Try
+            x1 = Int32.Parse(x1txtbx.Text)
+            y1 = Int32.Parse(y1txtbx.Text)
+            x2 = Int32.Parse(x2txtbx.Text)
+        Catch ex As Exception
+            WrongValue()
+            Return
+        End Try
         ' This is the label text from the last tick, so it can be up to one second behind the
         ' clock.
         DateString = Datelbl.Text.ToString()
@@ -86,9 +97,14 @@ Public Class Form1
     'Function: 'DateSmallbtn_Click'
     'This function retrieves the x1, y1 and x2 coordinates and sends them with the Datestring to the 'K8101.Drawtext' function to display the Datestring text on the device with a small font size
     Private Sub DateSmallbtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DateSmallbtn.Click
-        x1 = Int32.Parse(x1txtbx.Text)
-        y1 = Int32.Parse(y1txtbx.Text)
-        x2 = Int32.Parse(x2txtbx.Text)
+        Try
+            x1 = Int32.Parse(x1txtbx.Text)
+            y1 = Int32.Parse(y1txtbx.Text)
+            x2 = Int32.Parse(x2txtbx.Text)
+        Catch ex As Exception
+            WrongValue()
+            Return
+        End Try
         DateString = Datelbl.Text.ToString()
         Display.DrawText(DateString, K8101.TextSize.Small, x1, y1, x2)
     End Sub
@@ -111,73 +127,111 @@ Public Class Form1
     'Function: 'Button2_Click'
     'This function sends the buzzer value to the 'K8101.Buzzer' function which activates the buzzer with the chosen value
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        ' The value goes to the device as an Int32 without a range check. The text box limits
-        ' input to three characters.
-        Display.Buzzer(Int32.Parse(Buzzertxtbx.Text))
+        ' The value must fit the Byte that Buzzer takes. The text box limits input to three
+        ' characters, which still allows 256 to 999.
+        Try
+            Display.Buzzer(Int32.Parse(Buzzertxtbx.Text))
+        Catch ex As Exception
+            WrongValue()
+        End Try
     End Sub
 
     'Function: 'Button4_Click'
     'This function retrieves the x1, y1, width and height coordinates and sends them to the 'K8101.DrawSquare' function to draw a square on the device with those values
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         ' MaxLength 3 on these boxes still allows values from 256 to 999, which do not fit the
-        ' Byte fields.
-        x1 = Int32.Parse(sqx1txtbx.Text)
-        y1 = Int32.Parse(sqy1txtbx.Text)
-        w = Int32.Parse(sqwtxtbx.Text)
-        h = Int32.Parse(sqhtxtbx.Text)
+        ' Byte fields and are refused.
+        Try
+            x1 = Int32.Parse(sqx1txtbx.Text)
+            y1 = Int32.Parse(sqy1txtbx.Text)
+            w = Int32.Parse(sqwtxtbx.Text)
+            h = Int32.Parse(sqhtxtbx.Text)
+        Catch ex As Exception
+            WrongValue()
+            Return
+        End Try
         Display.DrawSquare(x1, y1, w, h)
     End Sub
 
     'Function: 'Button5_Click'
     'This function retrieves the x1, y1, width and height coordinates and sends them to the 'K8101.EraseSquare' function to erase the square on the device with those values
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
-        x1 = Int32.Parse(sqx1txtbx.Text)
-        y1 = Int32.Parse(sqy1txtbx.Text)
-        w = Int32.Parse(sqwtxtbx.Text)
-        h = Int32.Parse(sqhtxtbx.Text)
+        Try
+            x1 = Int32.Parse(sqx1txtbx.Text)
+            y1 = Int32.Parse(sqy1txtbx.Text)
+            w = Int32.Parse(sqwtxtbx.Text)
+            h = Int32.Parse(sqhtxtbx.Text)
+        Catch ex As Exception
+            WrongValue()
+            Return
+        End Try
         Display.EraseSquare(x1, y1, w, h)
     End Sub
 
     'Function: 'Button6_Click'
     'This function retrieves the x1 and y1 coordinates and sends them to the 'K8101.DrawPixel' function to draw a pixel on the device with those coordinates
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
-        x1 = Int32.Parse(pxx1txtbx.Text)
-        y1 = Int32.Parse(pxy1txtbx.Text)
+        Try
+            x1 = Int32.Parse(pxx1txtbx.Text)
+            y1 = Int32.Parse(pxy1txtbx.Text)
+        Catch ex As Exception
+            WrongValue()
+            Return
+        End Try
         Display.DrawPixel(x1, y1)
     End Sub
 
     'Function: 'Button7_Click'
     'This function retrieves the x1 and y1 coordinates and sends them to the 'K8101.ErasePixel' function to erase the pixel on the device with those coordinates
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
-        x1 = Int32.Parse(pxx1txtbx.Text)
-        y1 = Int32.Parse(pxy1txtbx.Text)
+        Try
+            x1 = Int32.Parse(pxx1txtbx.Text)
+            y1 = Int32.Parse(pxy1txtbx.Text)
+        Catch ex As Exception
+            WrongValue()
+            Return
+        End Try
         Display.ErasePixel(x1, y1)
     End Sub
 
     'Function: 'Contrast_Click'
     'This function retrieves the contrast value and sends it to the 'K8101.Contrast' function to set the contrast of the display to the chosen value
     Private Sub Contrast_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Contrast.Click
-        ' The contrast text box has no MaxLength, so any Int32 text is accepted and passed on.
-        Display.Contrast(Int32.Parse(cntrsttxtbx.Text))
+        ' The contrast text box has no MaxLength; a value that is no Byte is refused.
+        Try
+            Display.Contrast(Int32.Parse(cntrsttxtbx.Text))
+        Catch ex As Exception
+            WrongValue()
+        End Try
     End Sub
 
     'Function: 'Button9_Click'
     'This function retrieves the x1, y1, x2 and y2 coordinates and sends them to the 'K8101.DrawLine' function to draw a line on the device with those coordinates
     Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
-        x1 = Int32.Parse(lnx1txtbx.Text)
-        y1 = Int32.Parse(lny1txtbx.Text)
-        x2 = Int32.Parse(lnx2txtbx.Text)
-        y2 = Int32.Parse(lny2txtbx.Text)
+        Try
+            x1 = Int32.Parse(lnx1txtbx.Text)
+            y1 = Int32.Parse(lny1txtbx.Text)
+            x2 = Int32.Parse(lnx2txtbx.Text)
+            y2 = Int32.Parse(lny2txtbx.Text)
+        Catch ex As Exception
+            WrongValue()
+            Return
+        End Try
         Display.DrawLine(x1, y1, x2, y2)
     End Sub
 
     'Function: 'Button8_Click'
     'This function retrieves the x1, y1, x2 and y2 coordinates and sends them to the 'K8101.EraseLine' function to erase a line on the device with those coordinates
     Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
-        x1 = Int32.Parse(lnx1txtbx.Text)
-        y1 = Int32.Parse(lny1txtbx.Text)
-        x2 = Int32.Parse(lnx2txtbx.Text)
-        y2 = Int32.Parse(lny2txtbx.Text)
+        Try
+            x1 = Int32.Parse(lnx1txtbx.Text)
+            y1 = Int32.Parse(lny1txtbx.Text)
+            x2 = Int32.Parse(lnx2txtbx.Text)
+            y2 = Int32.Parse(lny2txtbx.Text)
+        Catch ex As Exception
+            WrongValue()
+            Return
+        End Try
         Display.EraseLine(x1, y1, x2, y2)
     End Sub
 
@@ -211,7 +265,11 @@ Public Class Form1
     'Function: 'Button11_Click'
     'This function attains the backlight value and sends it to the 'K8101.Backlight' function to set the backlight of the display to the chosen value
     Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
-        Display.Backlight(Int32.Parse(Backlighttxtbx.Text))
+        Try
+            Display.Backlight(Int32.Parse(Backlighttxtbx.Text))
+        Catch ex As Exception
+            WrongValue()
+        End Try
     End Sub
 
     'Function: 'btnInvertON_Click'
