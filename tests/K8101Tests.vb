@@ -19,15 +19,16 @@ Public Class K8101Tests
     End Sub
 
     <Test>
-    Public Sub TextsOf119And120CharactersArePadded()
+    Public Sub TextFramesAreWholeAndTextsOf119And120CharactersArePadded()
         display.Connect()
         Device.Mark()
         display.DrawText(New String("a"c, 119), K8101.TextSize.Small, 0, 0, 128)
         display.DrawText(New String("b"c, 120), K8101.TextSize.Large, 0, 0, 128)
         display.DrawText(New String("c"c, 121), K8101.TextSize.Large, 0, 0, 128)
-        Assert.That(Device.WaitFor("DrawText Large x1=0 y1=0 x2=128 ""c"), [Is].Not.Null)
+        display.DrawText(New String("d"c, 600), K8101.TextSize.Small, 0, 0, 128)
+        Assert.That(Device.WaitFor("DrawText Small x1=0 y1=0 x2=128 ""d"), [Is].Not.Null)
         Assert.That(Device.Lines().Select(Function(line) line.Split(""""c)(1)),
-                    [Is].EqualTo({New String("a"c, 119) & "  ", New String("b"c, 120) & " ", New String("c"c, 121)}))
+                    [Is].EqualTo({New String("a"c, 119) & "  ", New String("b"c, 120) & " ", New String("c"c, 121), New String("d"c, 600)}))
     End Sub
 
     <Test>

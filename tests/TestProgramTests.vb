@@ -56,6 +56,7 @@ Public Class TestProgramTests
         form.Button13.PerformClick()
         Assert.That(form.Display.Connected(), [Is].False)
         Click(form.Button2, form.Buzzertxtbx, "2")
+        form.Button1.PerformClick()
         Threading.Thread.Sleep(500)
         Assert.That(Device.Lines(), [Is].Empty)
     End Sub
@@ -140,5 +141,14 @@ Public Class TestProgramTests
         Assert.That(Device.WaitFor("DrawText Large x1=7 y1=25 x2=128 ""Button long pressed!"""), [Is].Not.Null)
         Application.DoEvents()
         Assert.That(form.Label1.Text, [Is].EqualTo("Button long pressed"))
+        ' A frame that reaches the port in two parts is one press.
+        Device.Mark()
+        Using port As New IO.FileStream(Environment.GetEnvironmentVariable("K8101_RUN") & "/device", IO.FileMode.Open, IO.FileAccess.Write, IO.FileShare.ReadWrite, 1)
+            port.Write({&HFF, &H5, &HFF}, 0, 3)
+            port.Flush()
+            Threading.Thread.Sleep(300)
+            port.Write({&H4, &H0}, 0, 2)
+        End Using
+        Assert.That(Device.WaitFor("DrawText Large x1=20 y1=25 x2=128 ""Button pressed!"""), [Is].Not.Null)
     End Sub
 End Class

@@ -80,7 +80,7 @@ Public Class K8101
             ' A plain Exception propagates out of Connect, and the port stays closed.
             Throw New System.Exception("No device found")
         End If
-        Dim Device As ManagementObject = Collection(0)
+        Dim Device As ManagementObject = Collection.Cast(Of ManagementObject)().First()
         ' DeviceID of Win32_SerialPort is the port name, such as "COM3", that
         ' SerialPort.PortName expects.
         PortName = Device("DeviceID").ToString
@@ -121,8 +121,9 @@ Public Class K8101
 
         'Read incoming data
         Dim Data(4) As Byte
-        ' Read may deliver fewer than 5 bytes. Positions not filled stay zero, so a frame
-        ' split across two events matches neither pattern.
+        ' A frame split across two events is read whole at the later one: its first bytes wait
+        ' in the port's buffer until all 5 have arrived.
+        If port.BytesToRead < 5 Then Exit Sub
         port.Read(Data, 0, 5)
 
         'Check which event is being fired
@@ -138,8 +139,7 @@ Public Class K8101
     'Draw Text
     Sub DrawText(ByVal str As String, ByVal size As K8101.TextSize, ByVal x1 As Byte, ByVal y1 As Byte, ByVal x2 As Byte)
 
-        ' 513-byte buffer. Write sends intLength + 9 bytes, which is the text length + 18, so
-        ' text longer than 495 characters makes this call throw.
+        ' 513-byte buffer, sized to the frame once its length is known.
         Dim Data(512) As Byte
         Dim checksum As Byte = &H0
         Dim intCount As Integer
@@ -174,6 +174,7 @@ Public Class K8101
 
         'Total command length
         intLength = intLength + 9
+        ReDim Preserve Data(intLength - 1)
 
         'command length LSB
         Data(1) = intLength And &HFF
@@ -219,14 +220,15 @@ Public Class K8101
         Next
 
         'Add checksum
-        Data(intCount2 + 1 + 6) = checksum
+        ' After the loop intCount2 is one past the last character, so the checksum follows the
+        ' text and the end byte closes the frame at the declared length.
+        Data(intCount2 + 6) = checksum
 
         'End byte
-        Data(intCount2 + 2 + 6) = &H55
+        Data(intCount2 + 1 + 6) = &H55
 
-        ' Unlike the other commands there is no Connected check; with the port closed
-        ' SerialPort.Write throws InvalidOperationException instead of doing nothing.
-        port.Write(Data, 0, intLength + 9)
+        'Send data
+        If (Connected() = True) Then port.Write(Data, 0, intLength)
     End Sub
 
     Sub Invert(ByVal inverted As Boolean)
@@ -546,5 +548,6 @@ Public Class K8101
             'Send data
             If (Connected() = True) Then port.Write(Data, 0, Data.Length)
         End If
+        bm.Dispose()
     End Sub
 End Class

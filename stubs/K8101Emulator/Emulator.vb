@@ -22,8 +22,11 @@ Module Emulator
         Do
             Dim start As Integer = device.ReadByte()
             If start = -1 Then Exit Do
-            ' Bytes between frames, such as the padding that DrawText sends after its frame, are skipped.
-            If start <> &HAA Then Continue Do
+            ' A byte between frames is no command: it is logged and skipped.
+            If start <> &HAA Then
+                Log(String.Format("Stray byte &H{0:X2}", start))
+                Continue Do
+            End If
             Dim head() As Byte = ReadBytes(3)
             Dim frame() As Byte
             Dim size As Integer = FrameSize(head)
@@ -50,7 +53,7 @@ Module Emulator
         Select Case head(2)
             Case &H1 : Return 1031                         ' image: &HAA &H06 &H04 &H01, 1024 bytes, 0, checksum, end
             Case &H2, &H3 : Return 6                       ' clear all, clear attributes
-            Case &H4, &H5 : Return head(0) + head(1) * 256 + 1 ' text: its length counts all but the terminating 0
+            Case &H4, &H5 : Return head(0) + head(1) * 256    ' text: its own length
             Case &H6, &H11, &H14, &H15 : Return 7          ' buzzer, contrast, backlight, invert
             Case &H7, &H8, &H12, &H13 : Return 10          ' squares and lines
             Case &H9, &H10 : Return 8                      ' pixels
@@ -79,7 +82,7 @@ Module Emulator
                 Return "ClearAttributes"
             Case &H4, &H5
                 Dim length As Integer = f(1) + f(2) * 256 - 9
-                Dim text As String = System.Text.Encoding.GetEncoding(28591).GetString(f, 7, length).TrimEnd(ChrW(0))
+                Dim text As String = System.Text.Encoding.GetEncoding(28591).GetString(f, 7, length)
                 Dim large As Boolean = f(3) = &H4
                 Draw(Sub(g)
                          g.TextRenderingHint = TextRenderingHint.SingleBitPerPixelGridFit

@@ -40,6 +40,8 @@ Namespace System.Management
     End Class
 
     Public Class ManagementObjectCollection
+        Implements IEnumerable
+
         Private ReadOnly objects As List(Of ManagementObject)
 
         Friend Sub New(objects As List(Of ManagementObject))
@@ -52,11 +54,9 @@ Namespace System.Management
             End Get
         End Property
 
-        Default Public ReadOnly Property Item(index As Integer) As ManagementObject
-            Get
-                Return objects(index)
-            End Get
-        End Property
+        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+            Return objects.GetEnumerator()
+        End Function
     End Class
 
     Public Class ManagementObjectSearcher
