@@ -70,10 +70,12 @@ Public Class EyesDisplayTests
         Device.Mark()
         Process.Start("xdotool", String.Format("mousemove {0} {1} mousedown 3", centre.X, centre.Y)).WaitForExit()
         Dim found As String = Device.WaitFor(Sent("RightClick"))
+        ' The label as it is while the button is held: after the release the next tick shows "Up".
+        Dim held As String = form.lblMouseRight.Text
         Process.Start("xdotool", "mouseup 3").WaitForExit()
         Assert.That(found, [Is].Not.Null)
         Assert.That(Device.WaitFor("Backlight 0"), [Is].Not.Null)
-        Assert.That(form.lblMouseRight.Text, [Is].EqualTo("Down"))
+        Assert.That(held, [Is].EqualTo("Down"))
     End Sub
 
     <Test>
