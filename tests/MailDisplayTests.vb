@@ -143,7 +143,7 @@ Public Class MailDisplayTests
     End Sub
 
     <Test>
-    Public Sub RefreshPlaysTheAlertOnlyWhenTheCountChanged()
+    Public Sub RefreshPlaysTheAlertOnlyWhenTheCountRose()
         Start()
         ConnectAs("reader", "secret")
         form.Timer1.Interval = 200
