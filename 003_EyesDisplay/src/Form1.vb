@@ -89,7 +89,7 @@ Public Class Form1
 
 #Region "MOUSE TRACKING"
 
-    Public Function GetCursorPosition(ByVal bounds As Rectangle) As Object
+    Public Function GetCursorPosition(ByVal bounds As Rectangle) As CursorPosition
 
         ' Corners must be tested before the middle rows, because the MiddleLeft and MiddleRight
         ' tests only check Y < Bottom, which a cursor above the top edge also passes. A cursor
@@ -118,7 +118,7 @@ Public Class Form1
 
     End Function
 
-    Private Sub Timer1_Tick_1(sender As System.Object, e As System.EventArgs) Handles Timer1.Tick
+    Private Sub Timer1_Tick(sender As System.Object, e As System.EventArgs) Handles Timer1.Tick
         Animate(GetCursorPosition(GetBoundsRect), System.Windows.Forms.Control.MouseButtons)
         SendEyes()
     End Sub
@@ -185,24 +185,23 @@ Public Class Form1
             Send = position.ToString
         End If
 
-        ' 1048576, 2097152 and 4194304 are the MouseButtons.Left, Right and Middle flags. These
-        ' checks run after the position, so a held button replaces the position image. If several
-        ' are held, the last one set (middle) wins.
-        If (CInt(Control.MouseButtons) And 1048576) Then
+        ' These checks run after the position, so a held button replaces the position image. If
+        ' several are held, the last one set (middle) wins.
+        If (Control.MouseButtons And System.Windows.Forms.MouseButtons.Left) Then
             lblMouseLeft.Text = "Down"
             Send = "LeftClick"
         Else
             lblMouseLeft.Text = "Up"
         End If
 
-        If (CInt(Control.MouseButtons) And 2097152) Then
+        If (Control.MouseButtons And System.Windows.Forms.MouseButtons.Right) Then
             lblMouseRight.Text = "Down"
             Send = "RightClick"
         Else
             lblMouseRight.Text = "Up"
         End If
 
-        If (CInt(Control.MouseButtons) And 4194304) Then
+        If (Control.MouseButtons And System.Windows.Forms.MouseButtons.Middle) Then
             lblMouseMiddle.Text = "Down"
             Send = "MiddleClick"
         Else
@@ -315,10 +314,10 @@ Public Class Form1
     End Sub
 
     Private Sub RunOnStartup_Click(sender As System.Object, e As System.EventArgs) Handles RunOnStartup.Click
-        Using versionkey As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion"), keyname2 As Microsoft.Win32.RegistryKey = versionkey.OpenSubKey("Run", True)
+        Using versionkey As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion"), runkey As Microsoft.Win32.RegistryKey = versionkey.OpenSubKey("Run", True)
             ' The path is quoted so Windows can start the program from a folder whose path contains
             ' spaces.
-            keyname2.SetValue("Eyes Display", Chr(34) & System.Windows.Forms.Application.ExecutablePath() & Chr(34))
+            runkey.SetValue("Eyes Display", Chr(34) & System.Windows.Forms.Application.ExecutablePath() & Chr(34))
         End Using
         RunOnStartup.Visible = False
         DisableRunOnStartup.Visible = True
