@@ -75,8 +75,6 @@ Public Class Form1
 '###############################################################################################################'
 #Region "Display Stuff"
     Private Sub DisplayStuff() 'check if static or not static and display
-        Dim empty(-1) As Byte
-
         If ZeroMessages = False Then
             ' Attributes are cleared before each redraw, so earlier draw settings do not carry
             ' over.
@@ -91,14 +89,14 @@ Public Class Form1
         'All that is here is not static on the screen
         'Texts on the sender, date, subject line and number of messages and selected message go here
 
-        Display.DrawText(senderlbl.Text.ToString, K8101.TextSize.Large, 0, 0, 113)
-        Display.DrawText(datelbl.Text.ToString, K8101.TextSize.Small, 0, 9, 113)
-        Display.DrawText(subjectlbl.Text.ToString, K8101.TextSize.Large, 0, 20, 128)
+        Display.DrawText(senderlbl.Text, K8101.TextSize.Large, 0, 0, 113)
+        Display.DrawText(datelbl.Text, K8101.TextSize.Small, 0, 9, 113)
+        Display.DrawText(subjectlbl.Text, K8101.TextSize.Large, 0, 20, 128)
         '###############################################################################################################'
-        Display.DrawText(countlbl.Text.ToString, K8101.TextSize.Large, 37, 56, 128)
-        Display.DrawText(countlbl.Text.ToString, K8101.TextSize.Large, 38, 56, 128)
-        Display.DrawText(selectedlbl.Text.ToString, K8101.TextSize.Large, 104, 56, 128)
-        Display.DrawText(selectedlbl.Text.ToString, K8101.TextSize.Large, 103, 56, 128)
+        Display.DrawText(countlbl.Text, K8101.TextSize.Large, 37, 56, 128)
+        Display.DrawText(countlbl.Text, K8101.TextSize.Large, 38, 56, 128)
+        Display.DrawText(selectedlbl.Text, K8101.TextSize.Large, 104, 56, 128)
+        Display.DrawText(selectedlbl.Text, K8101.TextSize.Large, 103, 56, 128)
     End Sub
     Private Sub DisplayStatic()
         'all that is static on the screen, the texts and the lines
@@ -282,7 +280,7 @@ Public Class Form1
 #End Region
 
 #Region "Form Buttons"
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles connecbtn.Click
+    Private Sub connecbtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles connecbtn.Click
         ConnectToServer()
     End Sub
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
@@ -295,13 +293,13 @@ Public Class Form1
         MessageBox.Show("Something went wrong! Unable to connect to the mail server", "Not Connected", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Display.DrawImage(Application.StartupPath & "/images/noincoming.bmp")
     End Sub
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles autoconcbx.CheckedChanged
+    Private Sub autoconcbx_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles autoconcbx.CheckedChanged
         Save()
     End Sub
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         GetNewest()
     End Sub
-    Private Sub Button2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         GetOldest()
     End Sub
 #End Region
@@ -378,7 +376,7 @@ Public Class Form1
 
 #Region "Button Presses"
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles disconnecbtn.Click
+    Private Sub disconnecbtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles disconnecbtn.Click
         DisconnectFromServer()
     End Sub
     Private Sub Button5_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
