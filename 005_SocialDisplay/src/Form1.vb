@@ -93,8 +93,7 @@ Public Class Form1
     Private Sub lblUsername_Click(sender As Object, e As EventArgs) Handles lblUsername.Click 'Show user connection state.
         Dim msgInt As Integer
         msgInt = MsgBox("Logout and forget user " & My.Settings.ScreenNameSaved.ToString & "?", MsgBoxStyle.OkCancel, "Forget User?")
-        ' MsgBox returns 1 when OK is chosen.
-        If msgInt = 1 Then 'User answers OK
+        If msgInt = MsgBoxResult.Ok Then 'User answers OK
             UnAuth() 'Unauthenticate
 
         Else 'Cancel is clicked, do nothing.
