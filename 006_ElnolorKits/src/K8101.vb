@@ -67,8 +67,6 @@ Public Class K8101
 
     'Findport K8101
     Protected Function GetPort() As String
-        Dim PortName As String
-
         Dim Scope As ManagementScope = New ManagementScope("root\CIMV2")
         Scope.Options.EnablePrivileges = True
         ' Matches the module by the USB vendor and product IDs inside its PNP device ID. With
@@ -83,8 +81,7 @@ Public Class K8101
         Dim Device As ManagementObject = Collection.Cast(Of ManagementObject)().First()
         ' DeviceID of Win32_SerialPort is the port name, such as "COM3", that
         ' SerialPort.PortName expects.
-        PortName = Device("DeviceID").ToString
-        Return PortName
+        Return Device("DeviceID").ToString
     End Function
 
     'Connect K8101

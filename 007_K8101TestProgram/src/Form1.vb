@@ -90,7 +90,7 @@ Public Class Form1
         End Try
         ' This is the label text from the last tick, so it can be up to one second behind the
         ' clock.
-        DateString = Datelbl.Text.ToString()
+        DateString = Datelbl.Text
         Display.DrawText(DateString, K8101.TextSize.Large, x1, y1, x2)
     End Sub
 
@@ -105,7 +105,7 @@ Public Class Form1
             WrongValue()
             Return
         End Try
-        DateString = Datelbl.Text.ToString()
+        DateString = Datelbl.Text
         Display.DrawText(DateString, K8101.TextSize.Small, x1, y1, x2)
     End Sub
 
